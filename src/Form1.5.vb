@@ -312,8 +312,6 @@ Partial Public Class Form1
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Make the ScrollForm full screen.
         FullForm()
-        Call MakeRoundButton(btnRoll)
-        Call MakeMenuButton(btnMenu)
 
         ExtDice0 = CheckExtDice0()
 
@@ -360,6 +358,10 @@ Partial Public Class Form1
         ' Must be sized before FormInit, whose SetArrayInitValues writes every slot.
         ReDim arrScores(Panel, 15)
         FormInit()
+        ' Hiding the form buttons repaints the form, which reads arrScores, so this follows the
+        ' ReDim.
+        Call MakeRoundButton(btnRoll)
+        Call MakeMenuButton(btnMenu)
 
         If ReadSaveFile(SaveFile) Then
             ' Clears the columns to -1 again before the saved values are applied.
@@ -367,9 +369,10 @@ Partial Public Class Form1
             SetSavedDelegates(arrSaved)
             SetPrevious(arrSaved)
             DrawRolls(intRollCount)
-            mnuUndo.Enabled = False
             TripScoresInit()
         End If
+        ' Nothing can be taken back yet, whether a game was loaded or not.
+        mnuUndo.Enabled = False
 
 
         ShowMultiPanels()

@@ -207,7 +207,7 @@ Partial Public Class Form1
         'check to see if user has a dice0.gif in the dice folder
         Dim SkinDiePath As String
         Dim GraphicDie As Bitmap
-        SkinDiePath = fullappPath & "\dice0.gif"
+        SkinDiePath = Path.Combine(fullappPath, "dice0.gif")
         Dim g As Graphics
         GraphicDie = CreateBitmapFromFile(g, SkinDiePath)
         ' Returns Nothing when no dice0.gif exists, so GetPicture falls back to the embedded face
@@ -225,10 +225,10 @@ Partial Public Class Form1
         ElseIf Number = 0 Or Number = 10 Then
             GetPicture = CType(LoadImageFromResource(Number), Bitmap)
         Else
-            If Not skinPath = "DEFAULT" Then
-                ' No separator is added after "\skins", so skinPath must begin with its own
-                ' backslash.
-                SkinDiePath = fullappPath & "\skins" & skinPath & "\dice" & Trim(Number) & ".gif"
+            If Not skinPath = "DEFAULT" And Not skinPath = "" Then
+                ' No separator is added after "skins", so skinPath must begin with its own
+                ' separator.
+                SkinDiePath = Path.Combine(fullappPath, "skins") & skinPath & Path.DirectorySeparatorChar & "dice" & Trim(Number) & ".gif"
                 'get from skin directory
                 GraphicDie = CreateBitmapFromFile(g, SkinDiePath)
 

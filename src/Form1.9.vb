@@ -132,9 +132,9 @@ Partial Public Class Form1
                         Return False
                     End If
                     img = objReader.ReadLine()
-                    ' The skin path must begin with a backslash, otherwise the "DEFAULT" skin is
-                    ' used.
-                    If img = "" OrElse (img.Chars(0)) <> "\" Then
+                    ' The skin path must begin with the path separator, otherwise the "DEFAULT"
+                    ' skin is used.
+                    If img = "" OrElse (img.Chars(0)) <> Path.DirectorySeparatorChar Then
                         img = "DEFAULT"
                     End If
                     ' Going through SetDefaults puts TripPanels back to 1 after a read.
@@ -180,12 +180,6 @@ Partial Public Class Form1
 #Region " Windows Form Designer generated code "
 
 #End Region
-
-    Public Property P1Name() As String
-
-    Public Property P2Name() As String
-
-    Public Property CPName() As String
 
     Private Sub btnRoll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRoll.Click
 

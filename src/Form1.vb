@@ -147,7 +147,7 @@ Partial Public Class Form1
   ''' fullappPath, and fullappPath above the save, high-score and option file paths that are built
   ''' from it.
   ''' </summary>
-  Dim fullappname As String = System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase
+  Dim fullappname As String = System.Reflection.Assembly.GetExecutingAssembly.Location
   ''' <summary>
   ''' The game's files sit in the folder the executing assembly was loaded from, not in the current
   ''' directory.
@@ -155,13 +155,13 @@ Partial Public Class Form1
   Dim fullappPath As String = System.IO.Path.GetDirectoryName(fullappname)
   Dim skinPath As String = "DEFAULT"
   'files
-  Dim SaveFile As String = fullappPath & "\sav0"
+  Dim SaveFile As String = System.IO.Path.Combine(fullappPath, "sav0")
   ''' <summary>
   ''' These paths are fixed once, when the form is constructed. Changing fullappPath later does not
   ''' move them.
   ''' </summary>
-  Dim HSFile As String = fullappPath & "\hsco"
-  Dim OptFile As String = fullappPath & "\opt"
+  Dim HSFile As String = System.IO.Path.Combine(fullappPath, "hsco")
+  Dim OptFile As String = System.IO.Path.Combine(fullappPath, "opt")
   'scoring
   Dim intTop As Integer
   Dim intbot As Integer

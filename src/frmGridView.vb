@@ -167,7 +167,7 @@ Public Class frmGridView
     ''' </summary>
     Private Function GetSkinDirs() As Boolean
         Try
-            Dim skinDirectory As String = appPath & "\skins"
+            Dim skinDirectory As String = Path.Combine(appPath, "skins")
 
             Dim dirs() As String = System.IO.Directory.GetDirectories(skinDirectory)
             ' the filled array is return
@@ -178,8 +178,8 @@ Public Class frmGridView
                 ' DEFAULT is listed only when at least one skin folder exists.
                 ListBox1.Items.Add("DEFAULT")
                 For Each dirName In dirs
-                    ' Mid is 1-based, so starting at Length + 1 keeps the leading backslash:
-                    ' "\Prog\skins\Red" gives "\Red".
+                    ' Mid is 1-based, so starting at Length + 1 keeps the leading separator:
+                    ' "/Prog/skins/Red" gives "/Red".
                     strSkinName = Mid(dirName, CInt(skinDirectory.Length + 1))
                     ListBox1.Items.Add(strSkinName)
                 Next

@@ -87,11 +87,11 @@ Partial Public Class frmScores
     End Sub
 
     'Holds the paths / filenames
-    Dim fullappname As String = System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase
+    Dim fullappname As String = System.Reflection.Assembly.GetExecutingAssembly().Location
     Dim fullappPath As String = System.IO.Path.GetDirectoryName(fullappname)
 
-    Dim HiScoreFile As String = fullappPath + "\" + "hsco"
-    Dim TopScoreFile As String = fullappPath + "\" + "tsco"
+    Dim HiScoreFile As String = Path.Combine(fullappPath, "hsco")
+    Dim TopScoreFile As String = Path.Combine(fullappPath, "tsco")
     Private Name(2) As String
     Private Score(10) As Integer
 

@@ -555,15 +555,15 @@ Partial Public Class Form1
                 End Select
             ElseIf intPlayerTurn = 2 Then
                 Select Case Player
-                    ' Row 2 is reached on player 2's turn only when TripPanels is not 3, because
-                    ' with three panels player 2 runs over rows 4 to 6. This case writes no
-                    ' weighted trip score.
+                    ' Rows 1 and 2 are reached on player 2's turn only when TripPanels is not 3,
+                    ' because with three panels player 2 runs over rows 4 to 6. Row 2 writes no
+                    ' weighted trip score; row 1 fills the first column as row 4 does.
                     Case 2
                         SetFormValues(txtDB1, c2Color, Values)
                         txtDBTo.Text = ColumnTotal(Values) 'Center Total section
                         lblDTT.Text = ColumnTopTotal(Values)
                         txtDBB.Text = Values(6)
-                    Case 4
+                    Case 1, 4
                         SetFormValues(txtS1, c1Color, Values)
                         arrTripScores(intPlayerTurn, 1) = ColumnTotal(Values) 'Top Total section
                         txtSTo.Text = arrTripScores(intPlayerTurn, 1)

@@ -2,7 +2,7 @@ Imports System.Reflection
 
 ''' <summary>
 ''' Answers the dialogs that the game opens while it is used: each new one is handed to the next
-''' answer in turn, or closed when none is left. Texts keeps what each one said.
+''' answer in turn, or closed where that answer is Nothing or none is left. Texts keeps what each one said.
 ''' </summary>
 Friend Class Dialogs
     Implements IDisposable
@@ -25,7 +25,8 @@ Friend Class Dialogs
                 ' A message box draws its text itself and keeps it in this field.
                 Dim Said As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                 Texts.Add(If(Said Is Nothing, f.Text, CStr(Said.GetValue(f))))
-                If Answers.Count > 0 Then Answers.Dequeue()(f) Else f.Close()
+                Dim Answer As Action(Of Form) = If(Answers.Count > 0, Answers.Dequeue(), Nothing)
+                If Answer Is Nothing Then f.Close() Else Answer(f)
             End If
         Next
     End Sub

@@ -237,6 +237,8 @@ Partial Public Class Form1
         RolloBtn.BackgroundImage = LoadResourceImage("rollb.bmp")
         RolloBtn.PressedImage = LoadResourceImage("roll.bmp")
         RolloBtn.Text = btn.Text
+        ' It takes the covered button's place in the tab order too, ahead of the score boxes.
+        RolloBtn.TabIndex = btn.TabIndex
 
         ' Install the event handler.
         AddHandler RolloBtn.Click, AddressOf btnRoll_Click
@@ -255,6 +257,7 @@ Partial Public Class Form1
         MenuBtn.ForeColor = Color.White
         MenuBtn.BackgroundImage = LoadResourceImage("menub.bmp")
         MenuBtn.PressedImage = LoadResourceImage("menu.bmp")
+        MenuBtn.TabIndex = btn.TabIndex
         ' Install the event handler.
         AddHandler MenuBtn.Click, AddressOf btnMenu_Click
         btn.Hide()

@@ -74,6 +74,15 @@ Friend Class Game
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Clicks the form itself, outside its controls, with the mouse's messages.</summary>
+    Public Sub ClickForm(ByVal X As Integer, ByVal Y As Integer)
+        Dim WndProc As MethodInfo = GetType(Form).GetMethod("WndProc", Hidden)
+        For Each Msg As Integer In New Integer() {&H201, &H202}
+            WndProc.Invoke(Form, New Object() {Message.Create(Form.Handle, Msg, New IntPtr(1), New IntPtr((Y << 16) Or X))})
+        Next
+        Application.DoEvents()
+    End Sub
+
     Public Sub Roll()
         Press(ImageButtons.First(Function(b) b.Text = "Roll"))
     End Sub

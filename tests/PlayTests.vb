@@ -62,6 +62,16 @@ Public Class PlayTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ClickBesideTheBoxesScoresNothing()
+        Using g As New Game
+            g.RollAs(1, 2, 3, 4, 6)
+            g.ClickForm(40, 100)
+            Assert.Equal("", g.Box("txtSCH").Text)
+            Assert.Equal(1, g.Get("intRollCount"))
+        End Using
+    End Sub
+
     <Theory>
     <InlineData(1, "1,1,2,3,1", 3)>
     <InlineData(6, "6,6,2,6,1", 18)>

@@ -36,6 +36,14 @@ Friend Class Dialogs
         Return DirectCast(Dialog.GetType().GetProperty(Name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Dialog), Control)
     End Function
 
+    ''' <summary>An answer that keeps the texts of the named parts in Found, then closes the dialog.</summary>
+    Public Shared Function Reader(ByVal Found As List(Of String), ByVal ParamArray Names() As String) As Action(Of Form)
+        Return Sub(f)
+                   Found.AddRange(Names.Select(Function(Name) Part(f, Name).Text))
+                   f.Close()
+               End Sub
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Clock.Dispose()
     End Sub

@@ -43,12 +43,8 @@ Public Class FileTests
 
     <Fact>
     Public Sub FullSheetEndsTheGameAndViewScoresShowsTheNewHighScore()
-        Dim Seen As String() = Nothing
-        Using g As New Game, d As New Dialogs(Nothing, Nothing, _
-                Sub(f)
-                    Seen = New String() {Dialogs.Part(f, "lblYName").Text, Dialogs.Part(f, "lblYScore").Text}
-                    f.Close()
-                End Sub)
+        Dim Seen As New List(Of String)
+        Using g As New Game, d As New Dialogs(Nothing, Nothing, Dialogs.Reader(Seen, "lblYName", "lblYScore"))
             g.PlayAll(6, 6, 6, 6, 6)
             Dim Total As String = g.Box("txtSTo").Text
             Assert.Equal("170", Total)

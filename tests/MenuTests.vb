@@ -89,12 +89,8 @@ Public Class MenuTests
 
     <Fact>
     Public Sub TwoPlayersInTripleYzeeKeepTheirOwnSheetsAndViewScoresShowsThem()
-        Dim Table As String() = Nothing
-        Using g As New Game, d As New Dialogs(
-                Sub(f)
-                    Table = New String() {"txt11", "txt23", "txt1Total", "txt2Total"}.Select(Function(n) Dialogs.Part(f, n).Text).ToArray()
-                    f.Close()
-                End Sub)
+        Dim Table As New List(Of String)
+        Using g As New Game, d As New Dialogs(Dialogs.Reader(Table, "txt11", "txt23", "txt1Total", "txt2Total"))
             g.Setup(2, 3)
             g.RollAs(6, 6, 6, 6, 6)
             g.Tap("txtT6")
@@ -123,12 +119,8 @@ Public Class MenuTests
 
     <Fact>
     Public Sub ViewScoresShowsTheHighScoresOfBothModes()
-        Dim Seen As String() = Nothing
-        Using g As New Game, d As New Dialogs(
-                Sub(f)
-                    Seen = New String() {"lblYName", "lblYScore", "lblTName", "lblTScore"}.Select(Function(n) Dialogs.Part(f, n).Text).ToArray()
-                    f.Close()
-                End Sub)
+        Dim Seen As New List(Of String)
+        Using g As New Game, d As New Dialogs(Dialogs.Reader(Seen, "lblYName", "lblYScore", "lblTName", "lblTScore"))
             File.WriteAllText(Path.Combine(Game.Folder, "hsco"), "Ann,120,Bea,300," & vbCrLf)
             g.Menu("mnuViewScores")
             Assert.Equal(New String() {"Ann", "120", "Bea", "300"}, Seen)

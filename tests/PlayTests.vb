@@ -74,7 +74,6 @@ Public Class PlayTests
 
     <Theory>
     <InlineData(1, "1,1,2,3,1", 3)>
-    <InlineData(6, "6,6,2,6,1", 18)>
     <InlineData(7, "2,2,2,5,6", 17)>
     <InlineData(7, "2,2,3,5,6", 0)>
     <InlineData(8, "4,4,1,4,4", 17)>

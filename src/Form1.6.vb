@@ -100,34 +100,34 @@ Partial Public Class Form1
     End Function
 
     ''' <summary>
-    ''' Stores the weighted score for one column and recomputes the combined total kept in index 0.
+    ''' Stores the weighted score for one column of the player whose sheet the row is, and recomputes
+    ''' that player's combined total kept in index 0.
     ''' </summary>
     Private Sub SetTripScores(ByVal ColTot As Integer, ByVal Col As Integer)
         Dim CountColumnFill As Integer
-        Dim PlayerTripScoreCount As Integer
+        Dim PlayerTripScoreCount As Integer = 1
         Dim intTripScore As Integer
 
         'move column up if YZEE box and tripyzee column is filled
         If Col > 3 Then
-            ' Rows 4 to 6 map onto 1 to 3, so both rows of a column share the same weight and
-            ' slot.
+            ' Rows 4 to 6 are player 2's sheets and map onto 1 to 3, so both players' rows of a
+            ' column share the same weight.
             Col -= 3
+            PlayerTripScoreCount = 2
         End If
 
         ' The column number is the weight. A column total of 100 gives 100 in column 1, 200 in
         ' column 2 and 300 in column 3.
         intTripScore = (Col * ColTot)
-        'fill player array in Trip Scores Array
-        For PlayerTripScoreCount = 1 To intPlayers
-            arrTripScores(PlayerTripScoreCount, Col) = intTripScore
-            ' Index 0 is cleared and rebuilt from columns 1 to 3 on each call, so scoring the same
-            ' column again replaces its share rather than adding to it.
-            arrTripScores(PlayerTripScoreCount, 0) = 0
-            'total each player's tripscores
-            For CountColumnFill = 1 To 3
-                arrTripScores(PlayerTripScoreCount, 0) += arrTripScores(PlayerTripScoreCount, CountColumnFill)
-            Next CountColumnFill
-        Next PlayerTripScoreCount
+        'fill the sheet's player in Trip Scores Array
+        arrTripScores(PlayerTripScoreCount, Col) = intTripScore
+        ' Index 0 is cleared and rebuilt from columns 1 to 3 on each call, so scoring the same
+        ' column again replaces its share rather than adding to it.
+        arrTripScores(PlayerTripScoreCount, 0) = 0
+        'total the player's tripscores
+        For CountColumnFill = 1 To 3
+            arrTripScores(PlayerTripScoreCount, 0) += arrTripScores(PlayerTripScoreCount, CountColumnFill)
+        Next CountColumnFill
 
     End Sub
     ''' <summary>

@@ -26,6 +26,24 @@ Public Class FileTests
     End Sub
 
     <Fact>
+    Public Sub ResumedTwoPlayerTripleYzeeShowsEachPlayersScoresInViewScores()
+        Using g As New Game
+            g.Setup(2, 3)
+            g.RollAs(5, 1, 1, 2, 3)
+            g.Tap("txtDB5")
+            g.RollAs(6, 5, 4, 2, 1)
+            g.Tap("txtTCH")
+            Assert.Equal(2, g.Get("intPlayerTurn"))
+            g.Menu("mnuExit")
+        End Using
+        Dim Table As New List(Of String)
+        Using g As New Game(KeepFiles:=True), d As New Dialogs(Dialogs.Reader(Table, "txt11", "txt12", "txt13", "txt1Total", "txt21", "txt22", "txt23", "txt2Total"))
+            g.Menu("mnuViewScores")
+            Assert.Equal(New String() {"0", "0", "54", "54", "0", "10", "0", "10"}, Table)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub OptionsFileKeepsNamesAndABadOneIsDeleted()
         Game.Clean()
         File.WriteAllText(Path.Combine(Game.Folder, "opt"), "Ann,Bob" & vbCrLf & "" & vbCrLf & "END" & vbCrLf)

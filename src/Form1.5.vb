@@ -111,6 +111,19 @@ Partial Public Class Form1
         GoToTurn()
         DrawRolls(intRollCount)
 
+        formGraphic.Dispose()
+        BorderPen.Dispose()
+        BKBrush.Dispose()
+        TopBrush.Dispose()
+        TopFontBrush.Dispose()
+        DiceBrush.Dispose()
+        LblBrush1.Dispose()
+        LblBrush2.Dispose()
+        LblBrush3.Dispose()
+        LblBrush4.Dispose()
+        LblFont.Dispose()
+        TitleFont.Dispose()
+        TopLblFont.Dispose()
     End Sub
 
     Private Sub DrawRolls(ByVal RollCount As Integer)
@@ -142,6 +155,12 @@ Partial Public Class Form1
                 formGraphic.FillEllipse(DotBrush, 193 + (iFont * iLoc), 251, 8, 8)
             Next
         End If
+        formGraphic.Dispose()
+        BorderPen.Dispose()
+        BKBrush.Dispose()
+        TextBrush.Dispose()
+        FontBrush.Dispose()
+        DotBrush.Dispose()
     End Sub
     Private Sub DrawDiceSquare(ByVal x As Integer, ByVal y As Integer, ByVal r As Integer, ByVal w As Integer, ByVal h As Integer, ByVal BKcolor As Color, ByVal Filletcolor As Color)
         Dim formGraphic As Graphics = Me.CreateGraphics
@@ -160,6 +179,9 @@ Partial Public Class Form1
         DrawFillet("tr", x2, y, r, BKcolor, Filletcolor)
         DrawFillet("tl", x, y, r, BKcolor, Filletcolor)
         formGraphic.DrawRectangle(FilletPen, x, y, w, h)
+        formGraphic.Dispose()
+        FilletPen.Dispose()
+        BKBrush.Dispose()
     End Sub
 
     ''' <summary>
@@ -202,6 +224,8 @@ Partial Public Class Form1
         fletGraphic.FillRectangle(FilletBrush, x1, y1, r, r)
         fletGraphic.FillEllipse(ErasePen, x2, y2, 2 * r, 2 * r)
         fletGraphic.Dispose()
+        FilletBrush.Dispose()
+        ErasePen.Dispose()
     End Sub
 
 
@@ -471,6 +495,14 @@ Partial Public Class Form1
         formGraphic.FillEllipse(BKBrush, intH, intA, 2 * intTop, 2 * intTop)
         formGraphic.FillEllipse(BKBrush, intH - (2 * intTop) + intHL, intA, 2 * intTop, 2 * intTop)
         formGraphic.DrawString(CPName, TitleFont, BkBrushNoColor, intH + intTop, intA + 2)
+        formGraphic.Dispose()
+        BorderPen.Dispose()
+        BKBrush.Dispose()
+        FontBrush.Dispose()
+        BkBrushNoColor.Dispose()
+        OpFontBrush.Dispose()
+        GameTitleBrush.Dispose()
+        TitleFont.Dispose()
     End Sub
 
     Private Sub GoToTurn()

@@ -143,6 +143,8 @@ Partial Public Class Form1
         ' Focus moves off the box before the early exit, so this happens in one-player games too,
         ' where no blink is shown.
         TextBox1.Focus()
+        ' The roll is used up by this score, so a box tapped during the blink takes nothing.
+        intRollCount = 0
         If intPlayers = 1 Then Exit Sub
         'store current backcolor
         controlstate = False
@@ -156,7 +158,7 @@ Partial Public Class Form1
                 controlstate = True
             End If
             ' DoEvents lets the color change paint before Sleep blocks. It also dispatches any
-            ' other pending input during the blink.
+            ' other pending input during the blink, and a tapped box then finds no roll to score.
             Application.DoEvents()
             System.Threading.Thread.Sleep(300)
         Next

@@ -15,46 +15,47 @@ Partial Public Class Form1
             'if correctly read then it will load the information on that
             'if it is unable to read it (due to all the save points) then
             'it will delete the file
-            Dim objReader As New System.IO.StreamReader(FilePath)
-            Dim Line As String
-            Line = objReader.ReadLine
-            Dim saveData() As String = Split(Line, ",")
-            Dim intv As Integer, intt As Integer
-            ' Players, turn, roll count and panel count are taken from the header before its
-            ' length is checked.
-            intPlayers = CInt(saveData(0))
-            intPlayerTurn = CInt(saveData(1))
-            intRollCount = CInt(saveData(2))
-            TripPanels = CInt(saveData(3))
-            ' Any header that does not split into 9 fields makes the file unusable, so it is
-            ' removed and False is returned.
-            If saveData.Length <> 9 Then
-                'we have some kind of issue
-                objReader.Close()
-                System.IO.File.Delete(FilePath)
-                ReadSaveFile = False
-            Else
-                ' Row 0 keeps the header values. Rows 1 to TripPanels * intPlayers each hold one
-                ' score line, with up to 16 columns.
-                ReDim arrSaved(TripPanels * intPlayers, 15)
-                For intv = 0 To saveData.Length - 1
-                    arrSaved(0, intv) = CInt(saveData(intv))
-                Next
-
-                ' There is one line per panel per player, in row order. For example, 2 players on
-                ' 3 panels give 6 lines after the header.
-                For intv = 1 To TripPanels * intPlayers
-                    Line = objReader.ReadLine()
-                    saveData = Split(Line, ",")
-                    ' The last comma-separated field of each line is not stored. A line ending in
-                    ' a comma splits into an empty last element.
-                    For intt = 0 To saveData.Length - 2
-                        arrSaved(intv, intt) = CInt(saveData(intt))
+            Using objReader As New System.IO.StreamReader(FilePath)
+                Dim Line As String
+                Line = objReader.ReadLine
+                Dim saveData() As String = Split(Line, ",")
+                Dim intv As Integer, intt As Integer
+                ' Any header that does not split into 9 fields makes the file unusable, so it is
+                ' removed and False is returned before any of its fields is read.
+                If saveData.Length <> 9 Then
+                    'we have some kind of issue
+                    objReader.Close()
+                    System.IO.File.Delete(FilePath)
+                    ReadSaveFile = False
+                Else
+                    ' Players, turn, roll count and panel count are taken from the header once its
+                    ' length is checked.
+                    intPlayers = CInt(saveData(0))
+                    intPlayerTurn = CInt(saveData(1))
+                    intRollCount = CInt(saveData(2))
+                    TripPanels = CInt(saveData(3))
+                    ' Row 0 keeps the header values. Rows 1 to TripPanels * intPlayers each hold one
+                    ' score line, with up to 16 columns.
+                    ReDim arrSaved(TripPanels * intPlayers, 15)
+                    For intv = 0 To saveData.Length - 1
+                        arrSaved(0, intv) = CInt(saveData(intv))
                     Next
-                Next
-                objReader.Close()
-                ReadSaveFile = True
-            End If
+
+                    ' There is one line per panel per player, in row order. For example, 2 players on
+                    ' 3 panels give 6 lines after the header.
+                    For intv = 1 To TripPanels * intPlayers
+                        Line = objReader.ReadLine()
+                        saveData = Split(Line, ",")
+                        ' The last comma-separated field of each line is not stored. A line ending in
+                        ' a comma splits into an empty last element.
+                        For intt = 0 To saveData.Length - 2
+                            arrSaved(intv, intt) = CInt(saveData(intt))
+                        Next
+                    Next
+                    objReader.Close()
+                    ReadSaveFile = True
+                End If
+            End Using
         Else
             ReadSaveFile = False
         End If
@@ -108,6 +109,7 @@ Partial Public Class Form1
                     objWriter.WriteLine("END")
                     objWriter.Flush()
                     objWriter.Close()
+                    Return True
                 Catch ex As System.Exception
                     Return False
                 End Try
@@ -253,15 +255,18 @@ Partial Public Class Form1
                 End If
             End If
         End If
-        ' The new player count is stored and a new game started whichever button is pressed.
+        ' The new player count is stored and a new game started only once OK is pressed, at this
+        ' prompt or at the one for the panel count.
         If frm.Players <> intPlayers Then
             If bolcancel = False Then
                 If MsgBox("You must start a new game for these changes.", vbOKCancel) = vbOK Then
-                    bolcancel = False
+                    bolcancel = True
                 End If
             End If
-            intPlayers = frm.Players
-            NewGame()
+            If bolcancel Then
+                intPlayers = frm.Players
+                NewGame()
+            End If
         End If
 
         ' CPName must follow the current turn after a possible new game.

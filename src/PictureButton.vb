@@ -37,7 +37,10 @@ Public Class PictureButton
         Dim TextFormat As New StringFormat
         TextFormat.Alignment = StringAlignment.Center
         TextFormat.LineAlignment = StringAlignment.Center
-        e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), RectangleF.op_Implicit(Me.ClientRectangle), TextFormat)
+        Dim TextBrush As New SolidBrush(Me.ForeColor)
+        e.Graphics.DrawString(Me.Text, Me.Font, TextBrush, RectangleF.op_Implicit(Me.ClientRectangle), TextFormat)
+        TextBrush.Dispose()
+        TextFormat.Dispose()
         MyBase.OnPaint(e)
     End Sub
 End Class

@@ -47,9 +47,10 @@ Partial Public Class frmAbout
         Dim myBrush As New SolidBrush(Color.Orange)
         Dim myBrushLineRed As New SolidBrush(Color.Red)
         ' Four 1-pixel rectangles stepped inward make a 4-pixel border; i = 3 draws at (3,3),
-        ' Width-6 by Height-6.
+        ' Width-7 by Height-7, since a rectangle's right and bottom edges lie on x + width and
+        ' y + height.
         For i = 0 To 3
-            gr.DrawRectangle(myPen, i, i, Me.Width - 2 * i, Me.Height - 2 * i)
+            gr.DrawRectangle(myPen, i, i, Me.Width - 2 * i - 1, Me.Height - 2 * i - 1)
         Next
         ' x = 48 clears the 32-pixel picture at (8,8).
         gr.DrawString("TripYzee!", myFontLarge, myBrush, 48, 16)
@@ -60,6 +61,14 @@ Partial Public Class frmAbout
         gr.DrawString("A Contoso Product", myFontItalic, myBrushLineRed, 77, 132)
 
         gr.DrawString("Thanks to Jamie R. for the Red Dice!", myFontItalic, myBrushLineRed, 5, 156)
+        gr.Dispose()
+        myPen.Dispose()
+        myFont.Dispose()
+        myFontItalic.Dispose()
+        myFontSmall.Dispose()
+        myFontLarge.Dispose()
+        myBrush.Dispose()
+        myBrushLineRed.Dispose()
 
     End Sub
 

@@ -156,6 +156,8 @@ Partial Public Class frmScores
             ' The form has no border, so four nested rectangles draw one.
             myGraphics.DrawRectangle(myPen, i, i, Me.Width - (2 * i), Me.Height - (2 * i))
         Next
+        myGraphics.Dispose()
+        myPen.Dispose()
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click

@@ -23,6 +23,12 @@ Public Class FileTests
             Assert.Equal("9", g.Box("txtS3").Text)
             Assert.Equal("12", g.Box("txtdb4").Text)
         End Using
+        ' A save file cut short in its first line is deleted, and a new game starts.
+        File.WriteAllText(Path.Combine(Game.Folder, "sav0"), "2,1" & vbCrLf)
+        Using g As New Game(KeepFiles:=True)
+            Assert.Equal(1, g.Get("intPlayers"))
+            Assert.False(File.Exists(Path.Combine(Game.Folder, "sav0")))
+        End Using
     End Sub
 
     <Fact>

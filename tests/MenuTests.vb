@@ -42,12 +42,20 @@ Public Class MenuTests
     End Sub
 
     <Fact>
-    Public Sub ModeChangeThatIsCancelledKeepsTheGame()
-        Using g As New Game, d As New Dialogs(AddressOf ChooseTriple, Sub(f) f.DialogResult = DialogResult.Cancel)
+    Public Sub ModeOrPlayersChangeThatIsCancelledKeepsTheGame()
+        Dim Cancel As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.Cancel
+        Using g As New Game, d As New Dialogs(AddressOf ChooseTriple, Cancel,
+                Sub(f)
+                    Check(f, "rbtn2Pl").Checked = True
+                    DirectCast(Dialogs.Part(f, "btnSave"), Button).PerformClick()
+                End Sub, Cancel)
             g.RollAs(1, 1, 2, 3, 4)
             g.Tap("txtS1")
             g.Menu("mnuOptions")
             Assert.Equal(1, g.Get("TripPanels"))
+            Assert.Equal("2", g.Box("txtS1").Text)
+            g.Menu("mnuOptions")
+            Assert.Equal(1, g.Get("intPlayers"))
             Assert.Equal("2", g.Box("txtS1").Text)
         End Using
     End Sub
@@ -61,8 +69,11 @@ Public Class MenuTests
             g.RollAs(4, 4, 4, 1, 2)
             g.Tap("txtS4")
             Assert.Equal("", g.Box("txtS4").Text)
+            ' A box tapped while the scored one blinks takes nothing.
+            g.Form.BeginInvoke(New Action(Sub() g.Box("txtDB5").Focus()))
             g.Tap("txtdb4")
             Assert.Equal("12", g.Box("txtdb4").Text)
+            Assert.Equal("", g.Box("txtDB5").Text)
             Assert.Equal("Player 1", g.Form.CPName)
             Assert.Equal(Color.Red, g.Call("SetPlayerTurnColor"))
             Assert.True(DirectCast(g.Part("Panel1"), Panel).Enabled)

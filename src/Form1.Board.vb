@@ -60,7 +60,7 @@ Partial Public Class Form1
         pbxTitle.Image = LoadResourceImage("title.bmp")
 
         ' Row i is 16 px tall at y = 24 + 16i, so row 1 starts at 40, level with Panel1's top.
-        ' aPL(i - 1) labels it.
+        ' aPadLabels(i - 1) labels it.
         For i = 1 To 16
             ' The Bonus and Upper Total rows are indented and Total is indented further. The
             ' offset xPanelLocation - 88 moves them with the columns.
@@ -83,7 +83,7 @@ Partial Public Class Form1
             Call formGraphic.FillRectangle(RowBrush, 5, RowHeight + (16 * i), xPanelLocation, 16)
 
             formGraphic.DrawLine(BorderPen, 5, RowHeight + (16 * i), xPanelLocation, RowHeight + (16 * i))
-            formGraphic.DrawString(aPL(i - 1), LblFont, TopFontBrush, LblLocation, RowHeight + 3 + (16 * i))
+            formGraphic.DrawString(aPadLabels(i - 1), LblFont, TopFontBrush, LblLocation, RowHeight + 3 + (16 * i))
             If i = 9 Then
                 formGraphic.DrawLine(BorderPen, 5, (RowHeight - 1) + (16 * i), xPanelLocation, (RowHeight - 1) + (16 * i))
             End If
@@ -96,7 +96,7 @@ Partial Public Class Form1
         ' and 50 match the fixed scores DiceTotal gives for full house, small straight, large
         ' straight and Yzee.
         For i = 0 To 6 'top labels
-            formGraphic.DrawString(aPT(i), TopLblFont, TopFontBrush, 75 + (xPanelLocation - 88), RowHeight + 4 + (16 * i))
+            formGraphic.DrawString(aPointLabels(i), TopLblFont, TopFontBrush, 75 + (xPanelLocation - 88), RowHeight + 4 + (16 * i))
 
         Next
 
@@ -128,7 +128,7 @@ Partial Public Class Form1
 
     Private Sub DrawRolls(ByVal RollCount As Integer)
         Dim formGraphic As Graphics = Me.CreateGraphics()
-        Dim iFont As Integer
+        Dim iRing As Integer
         Dim iLoc As Integer = 12
         Dim BorderPen As Pen
         Dim BKBrush As Brush = New SolidBrush(GameBackColor)
@@ -141,18 +141,18 @@ Partial Public Class Form1
 
         ' Ring centres line up at x 197 + 12i, y 255: the 14-px white disc at 190, the 10-px
         ' outline at 192 and the 8-px roll dot at 193.
-        For iFont = 0 To 2
-            Call formGraphic.FillEllipse(TextBrush, 190 + (iFont * iLoc), 248, 14, 14)
+        For iRing = 0 To 2
+            Call formGraphic.FillEllipse(TextBrush, 190 + (iRing * iLoc), 248, 14, 14)
         Next
 
-        For iFont = 0 To 2
-            formGraphic.DrawEllipse(BorderPen, 192 + (iFont * iLoc), 250, 10, 10)
+        For iRing = 0 To 2
+            formGraphic.DrawEllipse(BorderPen, 192 + (iRing * iLoc), 250, 10, 10)
         Next
 
         ' Draws one red dot per roll already made this turn, and 0 leaves all rings empty.
         If intRollCount > 0 Then
-            For iFont = 0 To intRollCount - 1
-                formGraphic.FillEllipse(DotBrush, 193 + (iFont * iLoc), 251, 8, 8)
+            For iRing = 0 To intRollCount - 1
+                formGraphic.FillEllipse(DotBrush, 193 + (iRing * iLoc), 251, 8, 8)
             Next
         End If
         formGraphic.Dispose()
@@ -220,19 +220,19 @@ Partial Public Class Form1
 
         Dim fletGraphic As Graphics = Me.CreateGraphics
         Dim FilletBrush As SolidBrush = New SolidBrush(Filletcolor)
-        Dim ErasePen As SolidBrush = New SolidBrush(BKcolor)
+        Dim EraseBrush As SolidBrush = New SolidBrush(BKcolor)
         fletGraphic.FillRectangle(FilletBrush, x1, y1, r, r)
-        fletGraphic.FillEllipse(ErasePen, x2, y2, 2 * r, 2 * r)
+        fletGraphic.FillEllipse(EraseBrush, x2, y2, 2 * r, 2 * r)
         fletGraphic.Dispose()
         FilletBrush.Dispose()
-        ErasePen.Dispose()
+        EraseBrush.Dispose()
     End Sub
 
 
     Private Sub PopPadLabelArray()
-        aPL = New String() {"Ones", "Twos", "Threes", "Fours", "Fives", "Sixes", "Bonus @ 63", "Upper Total", _
+        aPadLabels = New String() {"Ones", "Twos", "Threes", "Fours", "Fives", "Sixes", "Bonus @ 63", "Upper Total", _
                           "3 of a Kind", "4 of a Kind", "FullHouse", "Sm Straight", "Lg Straight", "Yzee!", "Chance", "Total"}
-        aPT = New String() {"DT", "DT", "25", "30", "40", "50", "DT"}
+        aPointLabels = New String() {"DT", "DT", "25", "30", "40", "50", "DT"}
         Label9.Visible = False
         lbl4K.Visible = False
         lblFH.Visible = False
@@ -248,24 +248,24 @@ Partial Public Class Form1
     ''' btnRoll_Click, then hides the original.
     ''' </summary>
     Private Sub MakeRoundButton(ByVal btn As Button)
-        Dim RolloBtn As New PictureButton
+        Dim RollBtn As New PictureButton
 
         ' Set the new button's parent.
-        RolloBtn.Parent = Me
+        RollBtn.Parent = Me
         ' Position the new button.
-        RolloBtn.Bounds = New Rectangle(btn.Left, _
+        RollBtn.Bounds = New Rectangle(btn.Left, _
             btn.Top, btn.Width, btn.Height)
 
         ' Set some properties.
-        RolloBtn.ForeColor = Color.DarkRed
-        RolloBtn.BackgroundImage = LoadResourceImage("rollb.bmp")
-        RolloBtn.PressedImage = LoadResourceImage("roll.bmp")
-        RolloBtn.Text = btn.Text
+        RollBtn.ForeColor = Color.DarkRed
+        RollBtn.BackgroundImage = LoadResourceImage("rollb.bmp")
+        RollBtn.PressedImage = LoadResourceImage("roll.bmp")
+        RollBtn.Text = btn.Text
         ' It takes the covered button's place in the tab order too, ahead of the score boxes.
-        RolloBtn.TabIndex = btn.TabIndex
+        RollBtn.TabIndex = btn.TabIndex
 
         ' Install the event handler.
-        AddHandler RolloBtn.Click, AddressOf btnRoll_Click
+        AddHandler RollBtn.Click, AddressOf btnRoll_Click
 
         'hide the form button
         btn.Hide()
@@ -470,37 +470,37 @@ Partial Public Class Form1
         Dim BKBrush As Brush = New SolidBrush(Color)
         Dim FontBrush As Brush = New SolidBrush(Color.Black)
         Dim BkBrushNoColor As Brush = New SolidBrush(Color.Black)
-        Dim OpFontBrush As Pen
+        Dim FramePen As Pen
         Dim BKReverse As Color = Color.FromArgb(255 - Color.R, 255 - Color.G, 255 - Color.B)
         Dim GameTitleBrush As Brush = New SolidBrush(C3Color)
         Dim TitleFont As Font = New Font("Arial", 9, FontStyle.Bold)
         BorderPen = New Pen(Color.Red)
         BorderPen = New Pen(Color.Black)
-        OpFontBrush = New Pen(Color)
-        Dim intH, intA, i, intTop As Integer
-        intH = 6  'left
-        intA = 18 'heigth
-        intTop = 9 'corner radius
-        Dim intHL As Integer = 81
-        Dim intAL As Integer = 20
+        FramePen = New Pen(Color)
+        Dim intLeft, intBannerTop, i, intRadius As Integer
+        intLeft = 6
+        intBannerTop = 18
+        intRadius = 9
+        Dim intBannerWidth As Integer = 81
+        Dim intBannerHeight As Integer = 20
         ' Three nested 1-px rectangles make a 3-px frame in the player colour, starting at y 26
         ' below the banner top.
         For i = 0 To 2
-            formGraphic.DrawRectangle(OpFontBrush, 0 + i, intA + intTop - 1 + i, Me.Width - 2 * i, _
-            Me.Height - (intA + intTop) - 2 * i)
+            formGraphic.DrawRectangle(FramePen, 0 + i, intBannerTop + intRadius - 1 + i, Me.Width - 2 * i, _
+            Me.Height - (intBannerTop + intRadius) - 2 * i)
         Next
         ' The banner is a rounded tab: a 63-px bar from x 15 plus 18-px circles at x 6 and x 69
         ' for the ends.
-        formGraphic.FillRectangle(BKBrush, intH + intTop, intA, intHL - (2 * intTop), intAL)
-        formGraphic.FillEllipse(BKBrush, intH, intA, 2 * intTop, 2 * intTop)
-        formGraphic.FillEllipse(BKBrush, intH - (2 * intTop) + intHL, intA, 2 * intTop, 2 * intTop)
-        formGraphic.DrawString(CPName, TitleFont, BkBrushNoColor, intH + intTop, intA + 2)
+        formGraphic.FillRectangle(BKBrush, intLeft + intRadius, intBannerTop, intBannerWidth - (2 * intRadius), intBannerHeight)
+        formGraphic.FillEllipse(BKBrush, intLeft, intBannerTop, 2 * intRadius, 2 * intRadius)
+        formGraphic.FillEllipse(BKBrush, intLeft - (2 * intRadius) + intBannerWidth, intBannerTop, 2 * intRadius, 2 * intRadius)
+        formGraphic.DrawString(CPName, TitleFont, BkBrushNoColor, intLeft + intRadius, intBannerTop + 2)
         formGraphic.Dispose()
         BorderPen.Dispose()
         BKBrush.Dispose()
         FontBrush.Dispose()
         BkBrushNoColor.Dispose()
-        OpFontBrush.Dispose()
+        FramePen.Dispose()
         GameTitleBrush.Dispose()
         TitleFont.Dispose()
     End Sub

@@ -54,7 +54,7 @@ Partial Public Class Form1
         Me.Panel2 = New System.Windows.Forms.Panel
         Me.pnlDti = New System.Windows.Forms.Panel
         Me.lblDTo = New System.Windows.Forms.Label
-        Me.pblDBo = New System.Windows.Forms.Panel
+        Me.pnlDBO = New System.Windows.Forms.Panel
         Me.pnlDBi = New System.Windows.Forms.Panel
         Me.lblDB = New System.Windows.Forms.Label
         Me.Panel12 = New System.Windows.Forms.Panel
@@ -71,7 +71,7 @@ Partial Public Class Form1
         Me.txtDBB = New System.Windows.Forms.TextBox
         Me.txtDB6 = New System.Windows.Forms.TextBox
         Me.txtDB5 = New System.Windows.Forms.TextBox
-        Me.txtdb4 = New System.Windows.Forms.TextBox
+        Me.txtDB4 = New System.Windows.Forms.TextBox
         Me.txtDB3 = New System.Windows.Forms.TextBox
         Me.txtDB2 = New System.Windows.Forms.TextBox
         Me.txtDB1 = New System.Windows.Forms.TextBox
@@ -460,7 +460,7 @@ Partial Public Class Form1
         '
         Me.Panel5.BackColor = System.Drawing.Color.DarkOrange
         Me.Panel5.Controls.Add(Me.Panel2)
-        Me.Panel5.Controls.Add(Me.pblDBo)
+        Me.Panel5.Controls.Add(Me.pnlDBO)
         Me.Panel5.Controls.Add(Me.Panel12)
         Me.Panel5.Controls.Add(Me.txtDBTo)
         Me.Panel5.Controls.Add(Me.txtDBCH)
@@ -473,7 +473,7 @@ Partial Public Class Form1
         Me.Panel5.Controls.Add(Me.txtDBB)
         Me.Panel5.Controls.Add(Me.txtDB6)
         Me.Panel5.Controls.Add(Me.txtDB5)
-        Me.Panel5.Controls.Add(Me.txtdb4)
+        Me.Panel5.Controls.Add(Me.txtDB4)
         Me.Panel5.Controls.Add(Me.txtDB3)
         Me.Panel5.Controls.Add(Me.txtDB2)
         Me.Panel5.Controls.Add(Me.txtDB1)
@@ -503,12 +503,12 @@ Partial Public Class Form1
         Me.lblDTo.Text = "0"
         Me.lblDTo.TextAlign = System.Drawing.ContentAlignment.TopCenter
         '
-        'pblDBo
+        'pnlDBO
         '
-        Me.pblDBo.BackColor = System.Drawing.Color.Black
-        Me.pblDBo.Controls.Add(Me.pnlDBi)
-        Me.pblDBo.Location = New System.Drawing.Point(0, 96)
-        Me.pblDBo.Size = New System.Drawing.Size(32, 16)
+        Me.pnlDBO.BackColor = System.Drawing.Color.Black
+        Me.pnlDBO.Controls.Add(Me.pnlDBi)
+        Me.pnlDBO.Location = New System.Drawing.Point(0, 96)
+        Me.pnlDBO.Size = New System.Drawing.Size(32, 16)
         '
         'pnlDBi
         '
@@ -652,14 +652,14 @@ Partial Public Class Form1
         Me.txtDB5.Text = ""
         Me.txtDB5.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
-        'txtdb4
+        'txtDB4
         '
-        Me.txtdb4.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular)
-        Me.txtdb4.Location = New System.Drawing.Point(0, 48)
-        Me.txtdb4.Multiline = True
-        Me.txtdb4.Size = New System.Drawing.Size(32, 20)
-        Me.txtdb4.Text = ""
-        Me.txtdb4.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.txtDB4.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular)
+        Me.txtDB4.Location = New System.Drawing.Point(0, 48)
+        Me.txtDB4.Multiline = True
+        Me.txtDB4.Size = New System.Drawing.Size(32, 20)
+        Me.txtDB4.Text = ""
+        Me.txtDB4.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'txtDB3
         '

@@ -642,26 +642,26 @@ Partial Public Class Form1
     Private Function GetCurrentValues(ByVal arrValues As Int32(,)) As Array
         Dim Count1 As Integer
         Dim Count2 As Integer
-        Dim arrScoresModelB(TripPanels * intPlayers, 15) As Int32
+        Dim arrSnapshot(TripPanels * intPlayers, 15) As Int32
         For Count1 = 1 To TripPanels * intPlayers
             For Count2 = 0 To 15
-                arrScoresModelB(Count1, Count2) = arrValues(Count1, Count2)
+                arrSnapshot(Count1, Count2) = arrValues(Count1, Count2)
             Next
         Next
 
         'Update the undo icon
         mnuUndo.Enabled = True
 
-        arrScoresModelB(0, 0) = intPlayers
-        arrScoresModelB(0, 1) = intPlayerTurn
-        arrScoresModelB(0, 2) = intRollCount
-        arrScoresModelB(0, 3) = TripPanels
-        arrScoresModelB(0, 4) = intD1
-        arrScoresModelB(0, 5) = intD2
-        arrScoresModelB(0, 6) = intD3
-        arrScoresModelB(0, 7) = intD4
-        arrScoresModelB(0, 8) = intD5
-        GetCurrentValues = arrScoresModelB
+        arrSnapshot(0, 0) = intPlayers
+        arrSnapshot(0, 1) = intPlayerTurn
+        arrSnapshot(0, 2) = intRollCount
+        arrSnapshot(0, 3) = TripPanels
+        arrSnapshot(0, 4) = intD1
+        arrSnapshot(0, 5) = intD2
+        arrSnapshot(0, 6) = intD3
+        arrSnapshot(0, 7) = intD4
+        arrSnapshot(0, 8) = intD5
+        GetCurrentValues = arrSnapshot
     End Function
 #End Region
 

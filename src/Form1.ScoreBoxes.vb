@@ -12,10 +12,10 @@ Partial Public Class Form1
     ''' Scores the current dice into the DB column's 4 box. Every handler below repeats these steps;
     ''' only the box, the card and the slot change.
     ''' </summary>
-    Private Sub txtdb4_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtdb4.GotFocus
+    Private Sub txtdb4_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDB4.GotFocus
         ' A box with text is already scored and must not be overwritten. With no roll yet there is
         ' nothing to score. Both cases end in the Else branch.
-        If Me.txtdb4.Text = "" And intRollCount > 0 Then
+        If Me.txtDB4.Text = "" And intRollCount > 0 Then
             ' This is the default card. For example, intPlayerTurn 2 with TripPanels 3 gives 6 and
             ' switches to card 5. intPlayerTurn 1 with TripPanels 3 gives 3 and keeps card 2.
             Dim thisScoreCard As Integer = 2
@@ -31,7 +31,7 @@ Partial Public Class Form1
             ' 3. From slot 7 on, category and slot are the same number, because slot 6 is the
             ' bonus.
             arrScores(thisScoreCard, 3) = DiceTotal(4, False)
-            Me.txtdb4.Text = CStr(arrScores(thisScoreCard, 3))
+            Me.txtDB4.Text = CStr(arrScores(thisScoreCard, 3))
 
             ' Copies this card's row into a flat array, because ColumnTotal and ColumnTopTotal
             ' take a single column.
@@ -51,8 +51,8 @@ Partial Public Class Form1
 
             ' Both TextBoxFillColor calls see the unfilled BackColor. Assigning BackColor first
             ' would change what the animation receives.
-            AnimateBoxScore(txtdb4, TextBoxFillColor(Me.txtdb4.BackColor))
-            Me.txtdb4.BackColor = TextBoxFillColor(Me.txtdb4.BackColor)
+            AnimateBoxScore(txtDB4, TextBoxFillColor(Me.txtDB4.BackColor))
+            Me.txtDB4.BackColor = TextBoxFillColor(Me.txtDB4.BackColor)
             ' Comes last, after the dice have already been turned into this score.
             ResetDice()
         Else

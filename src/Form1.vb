@@ -11,7 +11,7 @@ Partial Public Class Form1
 #Region " Windows Form Designer generated code "
 
   Friend WithEvents Panel22 As System.Windows.Forms.Panel
-  Friend WithEvents pblDBo As System.Windows.Forms.Panel
+  Friend WithEvents pnlDBO As System.Windows.Forms.Panel
   Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
   Friend WithEvents txtS1 As System.Windows.Forms.TextBox
   Friend WithEvents Panel1 As System.Windows.Forms.Panel
@@ -53,7 +53,7 @@ Partial Public Class Form1
   Friend WithEvents lblDB As System.Windows.Forms.Label
   Friend WithEvents txtDB5 As System.Windows.Forms.TextBox
   Friend WithEvents Panel23 As System.Windows.Forms.Panel
-  Friend WithEvents txtdb4 As System.Windows.Forms.TextBox
+  Friend WithEvents txtDB4 As System.Windows.Forms.TextBox
   Friend WithEvents txtDB3 As System.Windows.Forms.TextBox
   Friend WithEvents txtDB2 As System.Windows.Forms.TextBox
   Friend WithEvents txtDB1 As System.Windows.Forms.TextBox
@@ -209,8 +209,8 @@ Partial Public Class Form1
   ''' Both arrays are Nothing until assigned, so code must not read their Length or elements before
   ''' that.
   ''' </summary>
-  Dim aPL() As String 'player turns Left
-  Dim aPT() As String 'Player turns taken
+  Dim aPadLabels() As String 'row names of the score sheet
+  Dim aPointLabels() As String 'points beside the lower rows
   'gamecolors
   Dim c1Color As Color = Color.FromArgb(245, 240, 167) 'pale yellow
   Dim c2Color As Color = Color.FromArgb(250, 216, 96)

@@ -10,14 +10,14 @@ Partial Public Class frmAbout
 
     End Sub
 
-    Private backgroundimage As System.Drawing.Bitmap
+    Private bmpBackground As System.Drawing.Bitmap
 
     ' --- draw the background image. This method assumes that the image file is included in the project
     ' --- (with build action property set to 'resource') and that the namespace name is 'tripYzee'.
     Private Sub DrawBackground()
         ' If this name doesn't exactly match the embedded resource, the stream is Nothing and the
         ' Bitmap can't be created.
-        backgroundimage = New System.Drawing.Bitmap _
+        bmpBackground = New System.Drawing.Bitmap _
             (System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream _
             ("tripYzee.Image1.jpg"))
     End Sub
@@ -34,8 +34,8 @@ Partial Public Class frmAbout
         Dim i As Integer
 
 
-        e.Graphics.DrawImage(backgroundimage, Me.ClientRectangle, _
-               New Rectangle(0, 0, backgroundimage.Width, backgroundimage.Height), _
+        e.Graphics.DrawImage(bmpBackground, Me.ClientRectangle, _
+               New Rectangle(0, 0, bmpBackground.Width, bmpBackground.Height), _
                GraphicsUnit.Pixel)
 
         Dim myPen As New Pen(Color.Orange)

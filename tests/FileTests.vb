@@ -8,7 +8,7 @@ Public Class FileTests
         Using g As New Game
             g.Setup(2, 1)
             g.RollAs(4, 4, 4, 1, 2)
-            g.Tap("txtdb4")
+            g.Tap("txtDB4")
             g.RollAs(3, 3, 1, 3, 5)
             g.Tap("txtS3")
             g.RollAs(6, 5, 4, 3, 2)
@@ -21,7 +21,7 @@ Public Class FileTests
             Assert.Equal(1, g.Get("intRollCount"))
             Assert.Equal(New Integer() {6, 5, 4, 3, 2}, g.Dice)
             Assert.Equal("9", g.Box("txtS3").Text)
-            Assert.Equal("12", g.Box("txtdb4").Text)
+            Assert.Equal("12", g.Box("txtDB4").Text)
         End Using
         ' A save file cut short in its first line is deleted, and a new game starts.
         File.WriteAllText(Path.Combine(Game.Folder, "sav0"), "2,1" & vbCrLf)

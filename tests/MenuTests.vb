@@ -71,8 +71,8 @@ Public Class MenuTests
             Assert.Equal("", g.Box("txtS4").Text)
             ' A box tapped while the scored one blinks takes nothing.
             g.Form.BeginInvoke(New Action(Sub() g.Box("txtDB5").Focus()))
-            g.Tap("txtdb4")
-            Assert.Equal("12", g.Box("txtdb4").Text)
+            g.Tap("txtDB4")
+            Assert.Equal("12", g.Box("txtDB4").Text)
             Assert.Equal("", g.Box("txtDB5").Text)
             Assert.Equal("Player 1", g.Form.CPName)
             Assert.Equal(Color.Red, g.Call("SetPlayerTurnColor"))

@@ -35,9 +35,7 @@ Partial Public Class Form1
         Dim formGraphic As Graphics = Me.CreateGraphics()
         Dim BorderPen As Pen
         Dim BKBrush As Brush = New SolidBrush(GameBackColor)
-        Dim TopBrush As Brush = New SolidBrush(C3Color)
         Dim TopFontBrush As Brush = New SolidBrush(Color.Black)
-        Dim DiceBrush As Brush = New SolidBrush(Color.Yellow)
         Dim LblBrush1 As Brush = New SolidBrush(TLColor)
         ' Color.FromArgb throws if a component drops below 0, so TLColor and BLColor need green
         ' and blue of at least 60.
@@ -46,12 +44,10 @@ Partial Public Class Form1
         Dim LblBrush4 As Brush = New SolidBrush(BLColor)
         Dim RowBrush As Brush
         Dim LblFont As New Font("Arial", 8, FontStyle.Regular)
-        Dim TitleFont As New Font("Arial", 16, FontStyle.Italic)
         Dim TopLblFont As New Font("Arial", 6.75, FontStyle.Regular)
         Dim RowHeight, i, LblLocation As Integer
 
         RowHeight = 24
-        BorderPen = New Pen(Color.Red)
         BorderPen = New Pen(Color.Black)
 
         'erase form
@@ -114,15 +110,12 @@ Partial Public Class Form1
         formGraphic.Dispose()
         BorderPen.Dispose()
         BKBrush.Dispose()
-        TopBrush.Dispose()
         TopFontBrush.Dispose()
-        DiceBrush.Dispose()
         LblBrush1.Dispose()
         LblBrush2.Dispose()
         LblBrush3.Dispose()
         LblBrush4.Dispose()
         LblFont.Dispose()
-        TitleFont.Dispose()
         TopLblFont.Dispose()
     End Sub
 
@@ -131,12 +124,9 @@ Partial Public Class Form1
         Dim iRing As Integer
         Dim iLoc As Integer = 12
         Dim BorderPen As Pen
-        Dim BKBrush As Brush = New SolidBrush(GameBackColor)
         Dim TextBrush As Brush = New SolidBrush(Color.White)
-        Dim FontBrush As Brush = New SolidBrush(Color.Black)
         Dim DotBrush As Brush = New SolidBrush(Color.Red)
 
-        BorderPen = New Pen(Color.Red)
         BorderPen = New Pen(Color.Black)
 
         ' Ring centres line up at x 197 + 12i, y 255: the 14-px white disc at 190, the 10-px
@@ -157,9 +147,7 @@ Partial Public Class Form1
         End If
         formGraphic.Dispose()
         BorderPen.Dispose()
-        BKBrush.Dispose()
         TextBrush.Dispose()
-        FontBrush.Dispose()
         DotBrush.Dispose()
     End Sub
     Private Sub DrawDiceSquare(ByVal x As Integer, ByVal y As Integer, ByVal r As Integer, ByVal w As Integer, ByVal h As Integer, ByVal BKcolor As Color, ByVal Filletcolor As Color)
@@ -371,9 +359,9 @@ Partial Public Class Form1
         pnlTripTotals.BackColor = GameBackColor
 
         'set score box exampile
-        pnlSBi.BackColor = Color.FromArgb(c1Color.R, c1Color.G - 30, c1Color.B - 30)
-        pnlDBi.BackColor = Color.FromArgb(c2Color.R, c2Color.G - 30, c2Color.B - 30)
-        pnlTBi.BackColor = Color.FromArgb(C3Color.R, C3Color.G - 30, C3Color.B - 30)
+        pnlSBi.BackColor = TextBoxFillColor(c1Color)
+        pnlDBi.BackColor = TextBoxFillColor(c2Color)
+        pnlTBi.BackColor = TextBoxFillColor(C3Color)
 
         ' read settings file
         If SetSettings("Read") = False Then
@@ -449,15 +437,13 @@ Partial Public Class Form1
     End Function
 
     Private Sub SetBoxScoreColor(ByVal TextBoxName As Control, ByVal clrBack As Color)
-        Dim intCnt As Integer
         Dim ctlTextBox As Control
 
-        intCnt = 0
         ' Colours every TextBox sharing the given control's parent. The exact type test skips
         ' classes derived from TextBox.
         For Each ctlTextBox In TextBoxName.Parent.Controls
             If ctlTextBox.GetType Is GetType(TextBox) Then
-                DirectCast(ctlTextBox, TextBox).BackColor = clrBack
+                ctlTextBox.BackColor = clrBack
             End If
         Next
 
@@ -466,16 +452,10 @@ Partial Public Class Form1
     Private Sub SetPlayerTurn(ByVal Color As Color)
         'clear previous header
         Dim formGraphic As Graphics = Me.CreateGraphics()
-        Dim BorderPen As Pen
         Dim BKBrush As Brush = New SolidBrush(Color)
-        Dim FontBrush As Brush = New SolidBrush(Color.Black)
         Dim BkBrushNoColor As Brush = New SolidBrush(Color.Black)
         Dim FramePen As Pen
-        Dim BKReverse As Color = Color.FromArgb(255 - Color.R, 255 - Color.G, 255 - Color.B)
-        Dim GameTitleBrush As Brush = New SolidBrush(C3Color)
         Dim TitleFont As Font = New Font("Arial", 9, FontStyle.Bold)
-        BorderPen = New Pen(Color.Red)
-        BorderPen = New Pen(Color.Black)
         FramePen = New Pen(Color)
         Dim intLeft, intBannerTop, i, intRadius As Integer
         intLeft = 6
@@ -486,7 +466,7 @@ Partial Public Class Form1
         ' Three nested 1-px rectangles make a 3-px frame in the player colour, starting at y 26
         ' below the banner top.
         For i = 0 To 2
-            formGraphic.DrawRectangle(FramePen, 0 + i, intBannerTop + intRadius - 1 + i, Me.Width - 2 * i, _
+            formGraphic.DrawRectangle(FramePen, i, intBannerTop + intRadius - 1 + i, Me.Width - 2 * i, _
             Me.Height - (intBannerTop + intRadius) - 2 * i)
         Next
         ' The banner is a rounded tab: a 63-px bar from x 15 plus 18-px circles at x 6 and x 69
@@ -496,12 +476,9 @@ Partial Public Class Form1
         formGraphic.FillEllipse(BKBrush, intLeft - (2 * intRadius) + intBannerWidth, intBannerTop, 2 * intRadius, 2 * intRadius)
         formGraphic.DrawString(CPName, TitleFont, BkBrushNoColor, intLeft + intRadius, intBannerTop + 2)
         formGraphic.Dispose()
-        BorderPen.Dispose()
         BKBrush.Dispose()
-        FontBrush.Dispose()
         BkBrushNoColor.Dispose()
         FramePen.Dispose()
-        GameTitleBrush.Dispose()
         TitleFont.Dispose()
     End Sub
 
@@ -671,7 +648,7 @@ Partial Public Class Form1
     Private Function DiceTotal(ByVal DieCount As Integer, Optional ByVal FindVal As Boolean = False) As Integer
         'accepts Number of Dice or Tripzee All, Full House, Sm Straight, Lg Straight or Yzee
         'returns value for tripzee score position
-        Dim intTotal, Ones, Twos, Threes, Fours, Fives, Sixes As Integer
+        Dim intTotal As Integer
         Dim i, j As Integer
 
         intTotal = 0

@@ -18,8 +18,7 @@ Partial Public Class Form1
             Dim intTripFHColumn(15) As Integer
             ' The product is 6 only for player 2 with three panels, so player 2's triple sheet is
             ' row 6; otherwise row 3 is used, e.g. player 1 gives 1 * 3 = 3.
-            Dim intTest As Integer = intPlayerTurn * TripPanels
-            If intTest = 6 Then
+            If intPlayerTurn * TripPanels = 6 Then
                 'SECOND LINE
                 TripPanel = 6
             End If
@@ -59,8 +58,7 @@ Partial Public Class Form1
         If txtTSS.Text = "" And intRollCount > 0 Then
             Dim TripPanel As Integer = 3
             Dim intTripSSColumn(15) As Integer
-            Dim intTest As Integer = intPlayerTurn * TripPanels
-            If intTest = 6 Then
+            If intPlayerTurn * TripPanels = 6 Then
                 'SECOND LINE
                 TripPanel = 6
             End If
@@ -96,8 +94,7 @@ Partial Public Class Form1
         If txtTLS.Text = "" And intRollCount > 0 Then
             Dim TripPanel As Integer = 3
             Dim intTripLSColumn(15) As Integer
-            Dim intTest As Integer = intPlayerTurn * TripPanels
-            If intTest = 6 Then
+            If intPlayerTurn * TripPanels = 6 Then
                 'SECOND LINE
                 TripPanel = 6
             End If
@@ -132,8 +129,7 @@ Partial Public Class Form1
 
             Dim TripPanel As Integer = 3
             Dim intTripYZColumn(15) As Integer
-            Dim intTest As Integer = intPlayerTurn * TripPanels
-            If intTest = 6 Then
+            If intPlayerTurn * TripPanels = 6 Then
                 'SECOND LINE
                 TripPanel = 6
             End If
@@ -168,8 +164,7 @@ Partial Public Class Form1
 
             Dim TripPanel As Integer = 3
             Dim intTripCHColumn(15) As Integer
-            Dim intTest As Integer = intPlayerTurn * TripPanels
-            If intTest = 6 Then
+            If intPlayerTurn * TripPanels = 6 Then
                 'SECOND LINE
                 TripPanel = 6
             End If
@@ -208,29 +203,27 @@ Partial Public Class Form1
         Dim SkinDiePath As String
         Dim GraphicDie As Bitmap
         SkinDiePath = Path.Combine(fullappPath, "dice0.gif")
-        Dim g As Graphics
-        GraphicDie = CreateBitmapFromFile(g, SkinDiePath)
+        GraphicDie = CreateBitmapFromFile(SkinDiePath)
         ' Returns Nothing when no dice0.gif exists, so GetPicture falls back to the embedded face
         ' 0.
         CheckExtDice0 = GraphicDie
     End Function
 
     Private Function GetPicture(ByVal Number As Integer) As Image
-        Dim g As Graphics
         Dim SkinDiePath As String 'path to current skin
         Dim GraphicDie As Bitmap
         If Number = 0 And Not ExtDice0 Is Nothing Then
             'use the external gif 0
             GetPicture = ExtDice0
         ElseIf Number = 0 Or Number = 10 Then
-            GetPicture = CType(LoadImageFromResource(Number), Bitmap)
+            GetPicture = LoadImageFromResource(Number)
         Else
             If Not skinPath = "DEFAULT" And Not skinPath = "" Then
                 ' No separator is added after "skins", so skinPath must begin with its own
                 ' separator.
                 SkinDiePath = Path.Combine(fullappPath, "skins") & skinPath & Path.DirectorySeparatorChar & "dice" & Trim(Number) & ".gif"
                 'get from skin directory
-                GraphicDie = CreateBitmapFromFile(g, SkinDiePath)
+                GraphicDie = CreateBitmapFromFile(SkinDiePath)
 
                 If GraphicDie Is Nothing Then
                     MessageBox.Show("Cannot Load 'dice" & Trim(Number) & ".gif.' " & vbCrLf & _
@@ -245,14 +238,12 @@ Partial Public Class Form1
 
             Else
                 'get from embedded resources
-                GraphicDie = CType(LoadImageFromResource(Number), Bitmap)
-
-                GetPicture = GraphicDie
+                GetPicture = LoadImageFromResource(Number)
             End If
         End If
 
     End Function
-    Private Function CreateBitmapFromFile(ByVal g As Graphics, ByVal FILE_NAME As String) As Object
+    Private Function CreateBitmapFromFile(ByVal FILE_NAME As String) As Object
         ' // Loads a Bitmap object from a file.
         Dim bm As Bitmap
         ' Any load error yields Nothing, which callers treat as "no such file".
@@ -269,11 +260,11 @@ Partial Public Class Form1
         Dim anim As Integer
         ' Six frames of random faces; DoEvents lets each frame paint before the next.
         For anim = 1 To 6
-            If bolRollD1 = True Then pbxD1.Image = GetPicture((GetDieNumber() + 10))
-            If bolRollD2 = True Then pbxD2.Image = GetPicture((GetDieNumber() + 10))
-            If bolRollD3 = True Then pbxD3.Image = GetPicture((GetDieNumber() + 10))
-            If bolRollD4 = True Then pbxD4.Image = GetPicture((GetDieNumber() + 10))
-            If bolRollD5 = True Then pbxD5.Image = GetPicture((GetDieNumber() + 10))
+            If bolRollD1 = True Then pbxD1.Image = GetPicture(GetDieNumber() + 10)
+            If bolRollD2 = True Then pbxD2.Image = GetPicture(GetDieNumber() + 10)
+            If bolRollD3 = True Then pbxD3.Image = GetPicture(GetDieNumber() + 10)
+            If bolRollD4 = True Then pbxD4.Image = GetPicture(GetDieNumber() + 10)
+            If bolRollD5 = True Then pbxD5.Image = GetPicture(GetDieNumber() + 10)
             Application.DoEvents()
         Next
     End Sub
@@ -329,11 +320,11 @@ Partial Public Class Form1
     Private Sub pbxD1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbxD1.Click
         ' Before the first roll the die values are not set, so clicks are ignored.
         If intRollCount > 0 Then
-            bolRollD1 = (Not bolRollD1)
+            bolRollD1 = Not bolRollD1
             If bolRollD1 Then
                 ' The +10 face is shown while the die's roll flag is True, which marks the dice
                 ' that AnimateDice will reroll.
-                pbxD1.Image = GetPicture((10 + intD1))
+                pbxD1.Image = GetPicture(10 + intD1)
             Else
                 pbxD1.Image = GetPicture(intD1)
             End If
@@ -342,9 +333,9 @@ Partial Public Class Form1
 
     Private Sub pbxD2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbxD2.Click
         If intRollCount > 0 Then
-            bolRollD2 = (Not bolRollD2)
+            bolRollD2 = Not bolRollD2
             If bolRollD2 Then
-                pbxD2.Image = GetPicture((10 + intD2))
+                pbxD2.Image = GetPicture(10 + intD2)
             Else
                 pbxD2.Image = GetPicture(intD2)
             End If
@@ -353,9 +344,9 @@ Partial Public Class Form1
 
     Private Sub pbxD3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbxD3.Click
         If intRollCount > 0 Then
-            bolRollD3 = (Not bolRollD3)
+            bolRollD3 = Not bolRollD3
             If bolRollD3 Then
-                pbxD3.Image = GetPicture((10 + intD3))
+                pbxD3.Image = GetPicture(10 + intD3)
             Else
                 pbxD3.Image = GetPicture(intD3)
             End If
@@ -365,9 +356,9 @@ Partial Public Class Form1
     Private Sub pbxD4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbxD4.Click
 
         If intRollCount > 0 Then
-            bolRollD4 = (Not bolRollD4)
+            bolRollD4 = Not bolRollD4
             If bolRollD4 Then
-                pbxD4.Image = GetPicture((10 + intD4))
+                pbxD4.Image = GetPicture(10 + intD4)
             Else
                 pbxD4.Image = GetPicture(intD4)
             End If
@@ -378,9 +369,9 @@ Partial Public Class Form1
     Private Sub pbxD5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbxD5.Click
 
         If intRollCount > 0 Then
-            bolRollD5 = (Not bolRollD5)
+            bolRollD5 = Not bolRollD5
             If bolRollD5 Then
-                pbxD5.Image = GetPicture((10 + intD5))
+                pbxD5.Image = GetPicture(10 + intD5)
             Else
                 pbxD5.Image = GetPicture(intD5)
             End If
@@ -431,7 +422,7 @@ Partial Public Class Form1
         ' Returns True if any textbox on the same sheet, totals included, is still blank.
         For Each ctl In TextBoxName.Parent.Controls
             If ctl.GetType Is GetType(TextBox) Then
-                If CType(ctl, TextBox).Text = "" Then Return True
+                If ctl.Text = "" Then Return True
             End If
         Next
         Return False
@@ -443,7 +434,7 @@ Partial Public Class Form1
         'Remove all the values from the textbox from the selected sheet
         For Each ctl In TextBoxName.Parent.Controls
             If ctl.GetType Is GetType(TextBox) Then
-                CType(ctl, TextBox).Text = ""
+                ctl.Text = ""
             End If
         Next
     End Sub
@@ -504,11 +495,11 @@ Partial Public Class Form1
         Dim LoopEnd As Integer
         Dim Minus As Integer
         If intRollCount > 0 Then
-            pbxD1.Image = GetPicture((10 + intD1))
-            pbxD2.Image = GetPicture((10 + intD2))
-            pbxD3.Image = GetPicture((10 + intD3))
-            pbxD4.Image = GetPicture((10 + intD4))
-            pbxD5.Image = GetPicture((10 + intD5))
+            pbxD1.Image = GetPicture(10 + intD1)
+            pbxD2.Image = GetPicture(10 + intD2)
+            pbxD3.Image = GetPicture(10 + intD3)
+            pbxD4.Image = GetPicture(10 + intD4)
+            pbxD5.Image = GetPicture(10 + intD5)
         End If
 
         If TripPanels = 3 Then
@@ -589,7 +580,7 @@ Partial Public Class Form1
             lblDBTotal.Text = arrTripScores(intPlayerTurn, 2)
             lblTTotal.Text = arrTripScores(intPlayerTurn, 3)
             ' The labels were just set from arrTripScores, so this sums the three weighted totals.
-            arrTripScores(intPlayerTurn, 0) = CInt((lblSTotal.Text)) + CInt((lblDBTotal.Text)) + CInt((lblTTotal.Text))
+            arrTripScores(intPlayerTurn, 0) = CInt(lblSTotal.Text) + CInt(lblDBTotal.Text) + CInt(lblTTotal.Text)
             lblTripTotal.Text = "= " & arrTripScores(intPlayerTurn, 0)
         End If
 
@@ -621,13 +612,13 @@ Partial Public Class Form1
             If ctl.GetType Is GetType(TextBox) Then
                 ' A negative value marks an empty box; ClearArrays fills every score with -1.
                 If Values(Count) >= 0 Then
-                    CType(ctl, TextBox).Text = Values(Count)
+                    ctl.Text = Values(Count)
                     ' Filled boxes are darkened by 30 on green and blue, so the sheet colour's G
                     ' and B must be at least 30 or FromArgb throws.
-                    CType(ctl, TextBox).BackColor = Color.FromArgb(clrback.R, clrback.G - 30, clrback.B - 30)
+                    ctl.BackColor = TextBoxFillColor(clrback)
                 Else
-                    CType(ctl, TextBox).Text = ""
-                    CType(ctl, TextBox).BackColor = clrback
+                    ctl.Text = ""
+                    ctl.BackColor = clrback
                 End If
                 Count = Count - 1
             End If

@@ -136,7 +136,7 @@ Partial Public Class Form1
                     img = objReader.ReadLine()
                     ' The skin path must begin with the path separator, otherwise the "DEFAULT"
                     ' skin is used.
-                    If img = "" OrElse (img.Chars(0)) <> Path.DirectorySeparatorChar Then
+                    If img = "" OrElse img.Chars(0) <> Path.DirectorySeparatorChar Then
                         img = "DEFAULT"
                     End If
                     ' Going through SetDefaults puts TripPanels back to 1 after a read.
@@ -325,10 +325,8 @@ Partial Public Class Form1
     End Sub
 
     Private Function TextBoxFillColor(ByVal BackColor As Color) As Color
-        Dim clr As Color
         ' G and B must be at least 30, or the component goes below 0 and FromArgb rejects it.
-        clr = Color.FromArgb(BackColor.R, BackColor.G - 30, BackColor.B - 30)
-        TextBoxFillColor = clr
+        Return Color.FromArgb(BackColor.R, BackColor.G - 30, BackColor.B - 30)
     End Function
     ''' <summary>
     ''' The total boxes pass focus to the roll button so they cannot be typed into.

@@ -79,24 +79,22 @@ Partial Public Class Form1
         For Each ctrlobj In TextBoxName.Parent.Controls
             ' This is an exact type test, so controls derived from TextBox are not counted.
             If ctrlobj.GetType Is GetType(System.Windows.Forms.TextBox) Then
-                If CType(ctrlobj, TextBox).Text = "" Then
+                If ctrlobj.Text = "" Then
                     arrFilledScores(intCount) = 0
                 Else
-                    arrFilledScores(intCount) = CInt(CType(ctrlobj, TextBox).Text)
+                    arrFilledScores(intCount) = CInt(ctrlobj.Text)
                 End If
                 intCount += 1
             End If
         Next ctrlobj
 
-        FillBoxScore = arrFilledScores
-        Return FillBoxScore
+        Return arrFilledScores
 
     End Function
     Private Function GetDieNumber() As Integer
         ' Rnd returns a value in [0, 1), so the result is always 1 to 6. For example, 0.99 * 6 + 1
         ' = 6.94, which Int truncates to 6.
-        GetDieNumber = CInt(Int((Rnd() * 6) + 1))
-        Return GetDieNumber
+        Return CInt(Int((Rnd() * 6) + 1))
     End Function
 
     ''' <summary>

@@ -38,7 +38,7 @@ Public Class PictureButton
         TextFormat.Alignment = StringAlignment.Center
         TextFormat.LineAlignment = StringAlignment.Center
         Dim TextBrush As New SolidBrush(Me.ForeColor)
-        e.Graphics.DrawString(Me.Text, Me.Font, TextBrush, RectangleF.op_Implicit(Me.ClientRectangle), TextFormat)
+        e.Graphics.DrawString(Me.Text, Me.Font, TextBrush, Me.ClientRectangle, TextFormat)
         TextBrush.Dispose()
         TextFormat.Dispose()
         MyBase.OnPaint(e)

@@ -180,7 +180,7 @@ Public Class frmGridView
                 For Each dirName In dirs
                     ' Mid is 1-based, so starting at Length + 1 keeps the leading separator:
                     ' "/Prog/skins/Red" gives "/Red".
-                    strSkinName = Mid(dirName, CInt(skinDirectory.Length + 1))
+                    strSkinName = Mid(dirName, skinDirectory.Length + 1)
                     ListBox1.Items.Add(strSkinName)
                 Next
                 Return True

@@ -2,16 +2,8 @@ Imports System.IO
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    'The arrays used for the game
-
-    'Current info about the number of players
-    'and which one is playing
-
-    'program preferences:
-
 #Region " if a TRIP textbox gets focus "
 
-#Region "TRIP 1"
     Private Sub txtTFH_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTFH.GotFocus
         If txtTFH.Text = "" And intRollCount > 0 Then
             Dim TripPanel As Integer = 3
@@ -50,9 +42,6 @@ Partial Public Class Form1
         End If
 
     End Sub
-#End Region
-
-#Region "TRIP 2"
 
     Private Sub txtTSS_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTSS.GotFocus
         If txtTSS.Text = "" And intRollCount > 0 Then
@@ -86,9 +75,6 @@ Partial Public Class Form1
         End If
 
     End Sub
-#End Region
-
-#Region "TRIP 3"
 
     Private Sub txtTLS_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTLS.GotFocus
         If txtTLS.Text = "" And intRollCount > 0 Then
@@ -121,9 +107,7 @@ Partial Public Class Form1
         End If
 
     End Sub
-#End Region
 
-#Region "TRIP 4"
     Private Sub txtTYZ_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTYZ.GotFocus
         If txtTYZ.Text = "" And intRollCount > 0 Then
 
@@ -156,9 +140,7 @@ Partial Public Class Form1
             btnRoll.Focus()
         End If
     End Sub
-#End Region
 
-#Region "TRIP 5"
     Private Sub txtTCH_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTCH.GotFocus
         If txtTCH.Text = "" And intRollCount > 0 Then
 
@@ -191,7 +173,6 @@ Partial Public Class Form1
             btnRoll.Focus()
         End If
     End Sub
-#End Region
 
 #End Region
 

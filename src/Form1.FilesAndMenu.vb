@@ -179,10 +179,6 @@ Partial Public Class Form1
         frm.Dispose()
     End Function
 
-#Region " Windows Form Designer generated code "
-
-#End Region
-
     Private Sub btnRoll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRoll.Click
 
         ' A turn allows at most 3 rolls, and further clicks do nothing.

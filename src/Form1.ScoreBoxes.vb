@@ -2,17 +2,13 @@ Partial Public Class Form1
 
     Inherits System.Windows.Forms.Form
 
-#Region "Vars"
-
-#End Region
-
 #Region "TextBox Enter Events"
 
     ''' <summary>
     ''' Scores the current dice into the DB column's 4 box. Every handler below repeats these steps;
     ''' only the box, the card and the slot change.
     ''' </summary>
-    Private Sub txtdb4_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDB4.GotFocus
+    Private Sub txtDB4_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDB4.GotFocus
         ' A box with text is already scored and must not be overwritten. With no roll yet there is
         ' nothing to score. Both cases end in the Else branch.
         If Me.txtDB4.Text = "" And intRollCount > 0 Then
@@ -571,10 +567,6 @@ Partial Public Class Form1
             Me.btnRoll.Focus()
         End If
     End Sub
-
-#End Region
-
-#Region " Windows Form Designer generated code "
 
 #End Region
 

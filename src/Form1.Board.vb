@@ -97,11 +97,10 @@ Partial Public Class Form1
         Next
 
         For i = 0 To 4
-            Dim w As Integer = 40
-            Dim h As Integer = 48
-            ' The arguments put 48 into w and 40 into h, so each square is 48 wide and 40 tall,
-            ' each starting 40 px below the previous one.
-            DrawDiceSquare(186, 44 + (i * w), 12, h, w, Color.White, GameBackColor)
+            Dim h As Integer = 40
+            Dim w As Integer = 48
+            ' Each square is 48 wide and 40 tall, each starting 40 px below the previous one.
+            DrawDiceSquare(186, 44 + (i * h), 12, w, h, Color.White, GameBackColor)
         Next
 
         GoToTurn()
@@ -449,14 +448,14 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub SetPlayerTurn(ByVal Color As Color)
+    Private Sub SetPlayerTurn(ByVal TurnColor As Color)
         'clear previous header
         Dim formGraphic As Graphics = Me.CreateGraphics()
-        Dim BKBrush As Brush = New SolidBrush(Color)
+        Dim BKBrush As Brush = New SolidBrush(TurnColor)
         Dim BkBrushNoColor As Brush = New SolidBrush(Color.Black)
         Dim FramePen As Pen
         Dim TitleFont As Font = New Font("Arial", 9, FontStyle.Bold)
-        FramePen = New Pen(Color)
+        FramePen = New Pen(TurnColor)
         Dim intLeft, intBannerTop, i, intRadius As Integer
         intLeft = 6
         intBannerTop = 18

@@ -52,7 +52,6 @@ Partial Public Class Form1
                             arrSaved(intv, intt) = CInt(saveData(intt))
                         Next
                     Next
-                    objReader.Close()
                     ReadSaveFile = True
                 End If
             End Using
